@@ -58,8 +58,8 @@ Public Class FormMain
 		' If the folder cannot be created, no page is saved.
 		If DirectryCheck() Then
 			For Index = 0 To PAGE_MAXIMUM
-				' A Fixed3D border marks a page as changed. Registering, editing, moving and
-				' deleting set it, and only marked pages are written.
+				' A Fixed3D border marks a page as changed. Registering, editing, shifting, moving
+				' and deleting set it, and only marked pages are written.
 				If ElementsPool(Index).BorderStyle = BorderStyle.Fixed3D Then PageSave(Index)
 			Next
 		End If
@@ -311,6 +311,7 @@ Public Class FormMain
 				If ElementIndex > 0 Then
 					ElementIndex = ElementIndex - 1
 					ElementsPool(tabElementBank.SelectedIndex).Controls.SetChildIndex(DirectCast(sender, Control), ElementIndex)
+					ElementsPool(tabElementBank.SelectedIndex).BorderStyle = BorderStyle.Fixed3D
 				End If
 
 			Case chkMove.Checked
