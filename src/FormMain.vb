@@ -68,10 +68,14 @@ Public Class FormMain
 	Private Sub tlpTarget_CellPaint(sender As Object, e As TableLayoutCellPaintEventArgs) Handles tlpTarget.CellPaint
 		' Only the 3-pixel absolute spacer row and column get the hatch.
 		If tlpTarget.RowStyles(e.Row).SizeType = SizeType.Absolute Then
-			e.Graphics.FillRectangle(New HatchBrush(HatchStyle.LightVertical, SystemColors.ControlDark, Color.Transparent), e.CellBounds)
+			Using Brush As New HatchBrush(HatchStyle.LightVertical, SystemColors.ControlDark, Color.Transparent)
+				e.Graphics.FillRectangle(Brush, e.CellBounds)
+			End Using
 		End If
 		If tlpTarget.ColumnStyles(e.Column).SizeType = SizeType.Absolute Then
-			e.Graphics.FillRectangle(New HatchBrush(HatchStyle.LightHorizontal, SystemColors.ControlDark, Color.Transparent), e.CellBounds)
+			Using Brush As New HatchBrush(HatchStyle.LightHorizontal, SystemColors.ControlDark, Color.Transparent)
+				e.Graphics.FillRectangle(Brush, e.CellBounds)
+			End Using
 		End If
 	End Sub
 
@@ -260,10 +264,12 @@ Public Class FormMain
 				  Value & _
 				  If((InsertPoint = .TextLength) OrElse (InsertPoint < .TextLength AndAlso .Text.Chars(InsertPoint) <> Cap), Cap, "")
 
-			' Trim drops a space cap added at the very start or end of the text.
-			.Text = .Text.Insert(InsertPoint, InsertStrings).Trim()
+			' Trim drops a space cap added at the very start or end of the text, and the caret moves
+			' back by what it drops at the start.
+			Dim Inserted As String = .Text.Insert(InsertPoint, InsertStrings)
+			.Text = Inserted.Trim()
 			.Select()
-			.SelectionStart = InsertPoint + InsertStrings.Length
+			.SelectionStart = InsertPoint + InsertStrings.Length - (Inserted.Length - Inserted.TrimStart().Length)
 			.SelectionLength = 0
 
 		End With
@@ -401,13 +407,21 @@ Public Class FormMain
 	Private Sub flpElementPool_Paint(sender As Object, e As PaintEventArgs)
 		Select Case True
 			Case chkEdit.Checked
-				e.Graphics.FillRectangle(New HatchBrush(HatchStyle.WideDownwardDiagonal, Color.Aqua, Color.Blue), e.ClipRectangle)
+				Using Brush As New HatchBrush(HatchStyle.WideDownwardDiagonal, Color.Aqua, Color.Blue)
+					e.Graphics.FillRectangle(Brush, e.ClipRectangle)
+				End Using
 			Case chkLeftShift.Checked
-				e.Graphics.FillRectangle(New HatchBrush(HatchStyle.NarrowHorizontal, Color.LimeGreen, Color.Lime), e.ClipRectangle)
+				Using Brush As New HatchBrush(HatchStyle.NarrowHorizontal, Color.LimeGreen, Color.Lime)
+					e.Graphics.FillRectangle(Brush, e.ClipRectangle)
+				End Using
 			Case chkMove.Checked
-				e.Graphics.FillRectangle(New HatchBrush(HatchStyle.NarrowVertical, Color.LimeGreen, Color.Lime), e.ClipRectangle)
+				Using Brush As New HatchBrush(HatchStyle.NarrowVertical, Color.LimeGreen, Color.Lime)
+					e.Graphics.FillRectangle(Brush, e.ClipRectangle)
+				End Using
 			Case chkDelete.Checked
-				e.Graphics.FillRectangle(New HatchBrush(HatchStyle.WideUpwardDiagonal, Color.Yellow, Color.Black), e.ClipRectangle)
+				Using Brush As New HatchBrush(HatchStyle.WideUpwardDiagonal, Color.Yellow, Color.Black)
+					e.Graphics.FillRectangle(Brush, e.ClipRectangle)
+				End Using
 		End Select
 	End Sub
 
