@@ -34,7 +34,7 @@ Partial Class FormMain
         Me.lblOption = New System.Windows.Forms.Label()
         Me.tlpElement = New System.Windows.Forms.TableLayoutPanel()
         Me.btnElementRegister = New System.Windows.Forms.Button()
-        Me.FlowLayoutPanel2 = New System.Windows.Forms.FlowLayoutPanel()
+        Me.flpInsert = New System.Windows.Forms.FlowLayoutPanel()
         Me.btnInsertDirectry = New System.Windows.Forms.Button()
         Me.btnInsertFile = New System.Windows.Forms.Button()
         Me.flpOperation = New System.Windows.Forms.FlowLayoutPanel()
@@ -50,7 +50,7 @@ Partial Class FormMain
         Me.chkExitWithRun = New System.Windows.Forms.CheckBox()
         Me.tlpTarget.SuspendLayout()
         Me.tlpElement.SuspendLayout()
-        Me.FlowLayoutPanel2.SuspendLayout()
+        Me.flpInsert.SuspendLayout()
         Me.flpOperation.SuspendLayout()
         Me.pnlRun.SuspendLayout()
         Me.SuspendLayout()
@@ -172,7 +172,7 @@ Partial Class FormMain
         Me.tlpElement.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
         Me.tlpElement.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
         Me.tlpElement.Controls.Add(Me.btnElementRegister, 0, 0)
-        Me.tlpElement.Controls.Add(Me.FlowLayoutPanel2, 1, 1)
+        Me.tlpElement.Controls.Add(Me.flpInsert, 1, 1)
         Me.tlpElement.Controls.Add(Me.flpOperation, 0, 2)
         Me.tlpElement.Controls.Add(Me.tabElementBank, 0, 1)
         Me.tlpElement.Location = New System.Drawing.Point(9, 97)
@@ -195,17 +195,17 @@ Partial Class FormMain
         Me.btnElementRegister.Text = "↓ 登録 ↓"
         Me.btnElementRegister.UseVisualStyleBackColor = True
         '
-        'FlowLayoutPanel2
+        'flpInsert
         '
-        Me.FlowLayoutPanel2.AutoSize = True
-        Me.FlowLayoutPanel2.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
-        Me.FlowLayoutPanel2.Controls.Add(Me.btnInsertDirectry)
-        Me.FlowLayoutPanel2.Controls.Add(Me.btnInsertFile)
-        Me.FlowLayoutPanel2.Location = New System.Drawing.Point(485, 29)
-        Me.FlowLayoutPanel2.Margin = New System.Windows.Forms.Padding(0)
-        Me.FlowLayoutPanel2.Name = "FlowLayoutPanel2"
-        Me.FlowLayoutPanel2.Size = New System.Drawing.Size(81, 58)
-        Me.FlowLayoutPanel2.TabIndex = 2
+        Me.flpInsert.AutoSize = True
+        Me.flpInsert.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
+        Me.flpInsert.Controls.Add(Me.btnInsertDirectry)
+        Me.flpInsert.Controls.Add(Me.btnInsertFile)
+        Me.flpInsert.Location = New System.Drawing.Point(485, 29)
+        Me.flpInsert.Margin = New System.Windows.Forms.Padding(0)
+        Me.flpInsert.Name = "flpInsert"
+        Me.flpInsert.Size = New System.Drawing.Size(81, 58)
+        Me.flpInsert.TabIndex = 2
         '
         'btnInsertDirectry
         '
@@ -350,7 +350,7 @@ Partial Class FormMain
         Me.tlpTarget.PerformLayout()
         Me.tlpElement.ResumeLayout(False)
         Me.tlpElement.PerformLayout()
-        Me.FlowLayoutPanel2.ResumeLayout(False)
+        Me.flpInsert.ResumeLayout(False)
         Me.flpOperation.ResumeLayout(False)
         Me.flpOperation.PerformLayout()
         Me.pnlRun.ResumeLayout(False)
@@ -369,7 +369,7 @@ Partial Class FormMain
 	Friend WithEvents lblOption As Label
 	Friend WithEvents tlpElement As TableLayoutPanel
 	Friend WithEvents btnElementRegister As Button
-	Friend WithEvents FlowLayoutPanel2 As FlowLayoutPanel
+	Friend WithEvents flpInsert As FlowLayoutPanel
 	Friend WithEvents btnInsertDirectry As Button
 	Friend WithEvents btnInsertFile As Button
 	Friend WithEvents btnRun As Button
