@@ -304,19 +304,19 @@ Public Class FormMain
 
 			Case chkEdit.Checked
 
-				Dim Reg As String = InputBox("内容を修正してください。", My.Application.Info.Title & " - [修正]", PointedElement.Text)
-				If Reg IsNot "" Then
-					PointedElement.Text = Reg
+				Dim EditedElement As String = InputBox("内容を修正してください。", My.Application.Info.Title & " - [修正]", PointedElement.Text)
+				If EditedElement IsNot "" Then
+					PointedElement.Text = EditedElement
 					ElementsPool(tabElementBank.SelectedIndex).BorderStyle = BorderStyle.Fixed3D
 				End If
 
 			Case chkLeftShift.Checked
 
-				Dim ElementIndex As Integer = ElementsPool(tabElementBank.SelectedIndex).Controls.GetChildIndex(DirectCast(sender, Control))
+				Dim ElementIndex As Integer = ElementsPool(tabElementBank.SelectedIndex).Controls.GetChildIndex(PointedElement)
 				' The first element cannot move further left.
 				If ElementIndex > 0 Then
 					ElementIndex = ElementIndex - 1
-					ElementsPool(tabElementBank.SelectedIndex).Controls.SetChildIndex(DirectCast(sender, Control), ElementIndex)
+					ElementsPool(tabElementBank.SelectedIndex).Controls.SetChildIndex(PointedElement, ElementIndex)
 					ElementsPool(tabElementBank.SelectedIndex).BorderStyle = BorderStyle.Fixed3D
 				End If
 
